@@ -24,8 +24,7 @@ Public Class Keyring
 
     Private Shared Function NewHome() As String
         ' mktemp makes the folder private, as GnuPG wants its home.
-        Dim mktemp = Process.Start(New ProcessStartInfo("mktemp", "-d") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim home = mktemp.StandardOutput.ReadToEnd().Trim()
+        Dim home = Commands.Run("mktemp", "-d").Trim()
         File.WriteAllText(Path.Combine(home, "gpg.conf"), "emit-version" & vbLf & "keyserver hkp://127.0.0.1:11371" & vbLf)
         Return home
     End Function
@@ -38,17 +37,7 @@ Public Class Keyring
     End Function
 
     Private Shared Function Gpg(home As String, arguments As String, Optional input As String = "") As String
-        Dim start As New ProcessStartInfo("gpg1", "--homedir """ & home & """ --batch " & arguments) With {
-            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .RedirectStandardError = True}
-        Using p = Process.Start(start)
-            p.StandardInput.Write(input)
-            p.StandardInput.Close()
-            Dim output = p.StandardOutput.ReadToEnd()
-            Dim errors = p.StandardError.ReadToEnd()
-            p.WaitForExit()
-            Assert.True(p.ExitCode = 0, "gpg1 " & arguments & " failed: " & errors)
-            Return output
-        End Using
+        Return Commands.Run("gpg1", "--homedir """ & home & """ --batch " & arguments, input)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

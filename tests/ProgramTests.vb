@@ -38,11 +38,7 @@ Public Class ProgramTests
     End Sub
 
     Private Function XdoTool(arguments As String) As String
-        Using tool = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim output = tool.StandardOutput.ReadToEnd()
-            tool.WaitForExit()
-            Return output
-        End Using
+        Return Commands.Run("xdotool", arguments)
     End Function
 
 End Class
