@@ -135,13 +135,12 @@ Public Class MainWindow
                 labelOutputStatus.Visible = True
                 'Good signature
             Else
-                ' With Singleline, the leading and trailing .* take in the whole text, so a match
-                ' leaves only the captured 8-digit key ID. If there is no match, Replace returns
-                ' the entire GnuPG output unchanged. The value is kept for buttonGetPubKey, so it
-                ' is set before the signature branches below.
-                receivedSigKey = Regex.Replace(tBoxGPGOut.Text, _
-                                            ".*gpg: Signature made .* using (?:R|D)SA key ID ([0-9a-f]{8}).*",
-                                            "$1", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+                ' Takes the key ID, short ("key ID 1234ABCD") or long or a fingerprint ("key
+                ' 0123456789ABCDEF"); without a match it is empty. The value is kept for
+                ' buttonGetPubKey, so it is set before the signature branches below.
+                receivedSigKey = Regex.Match(tBoxGPGOut.Text, _
+                                            ".*gpg: Signature made .* using (?:R|D)SA key (?:ID )?([0-9a-f]{8,}).*",
+                                            RegexOptions.Singleline Or RegexOptions.IgnoreCase).Groups(1).Value
 
                 Dim sigOwner As New Regex(".*gpg: Good signature from ""(.*?)"".*",
                                             RegexOptions.Singleline Or RegexOptions.IgnoreCase)

@@ -145,6 +145,19 @@ Public Class GnupgTests
             Assert.Equal("Good signature" & vbLf & "Key ID " & keys.SentKey, w.labelOutputStatus.Text)
             Assert.Equal("from Bob", w.tBoxOutput.Text.TrimEnd())
         End Using
+
+        ' Again with the long key IDs that gpg.conf can ask for.
+        keys.Forget(keys.SentKey)
+        Dim conf = Path.Combine(keys.Home, "gpg.conf")
+        File.WriteAllText(conf, Keyring.Conf & "keyid-format long" & vbLf)
+        Try
+            Using w = Verdict(keys.SignedBy(keys.SentKey, "from Bob"))
+                UI.Click(w.buttonGetPubKey)
+                Assert.Matches("^Good signature\nKey ID [0-9A-F]{8}" & keys.SentKey & "$", w.labelOutputStatus.Text)
+            End Using
+        Finally
+            File.WriteAllText(conf, Keyring.Conf)
+        End Try
     End Sub
 
     <Fact>

@@ -22,10 +22,18 @@ Public Class Keyring
         Return Gpg(OtherHome, "-a --clearsign -u " & key, text)
     End Function
 
+    ''' <summary>The gpg.conf of both keyrings.</summary>
+    Public Const Conf As String = "emit-version" & vbLf & "keyserver hkp://127.0.0.1:11371" & vbLf
+
+    ''' <summary>Deletes the public key from the user's keyring.</summary>
+    Public Sub Forget(key As String)
+        Gpg(Home, "--yes --delete-keys " & key)
+    End Sub
+
     Private Shared Function NewHome() As String
         ' mktemp makes the folder private, as GnuPG wants its home.
         Dim home = Commands.Run("mktemp", "-d").Trim()
-        File.WriteAllText(Path.Combine(home, "gpg.conf"), "emit-version" & vbLf & "keyserver hkp://127.0.0.1:11371" & vbLf)
+        File.WriteAllText(Path.Combine(home, "gpg.conf"), Conf)
         Return home
     End Function
 
