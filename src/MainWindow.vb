@@ -52,6 +52,7 @@ Public Class MainWindow
                 If (cBoxCrypKey.Text.Length >= 8) Then
                     inputArgs = inputArgs & " -r " & QuoteArg(cBoxCrypKey.Text)
                 Else 'no cipher key here, aborting
+                    File.Delete(inFile)
                     Exit Sub
                 End If
             ElseIf (ckbSign.Checked) Then
@@ -78,7 +79,12 @@ Public Class MainWindow
 
         Dim theProcess As New System.Diagnostics.Process
         theProcess.StartInfo = p
-        theProcess.Start()
+        Try
+            theProcess.Start()
+        Catch
+            File.Delete(inFile)
+            Throw
+        End Try
         Dim StandardOutput As StreamReader = theProcess.StandardOutput
         Dim StandardError As StreamReader = theProcess.StandardError
 

@@ -13,6 +13,9 @@ Public Class GnupgTests
         Me.keys = keys
     End Sub
 
+    ''' <summary>The temp file that the program writes the input box to for GnuPG.</summary>
+    Private Shared ReadOnly InputFile As String = Path.GetTempPath() & "visualgpg.in"
+
     Private Shared ReadOnly CommentHeader As String = "Version: .*" & vbLf & "Comment: Using VisualGPG v" &
         Regex.Escape(GetType(VisualGPG.MainWindow).Assembly.GetName().Version.ToString()) & vbLf
 
@@ -84,7 +87,29 @@ Public Class GnupgTests
             Execute(w, "secret", w.ckbEncrypt)
             Assert.Equal("", w.tBoxGPGOut.Text)
             Assert.Equal("", w.tBoxOutput.Text)
+            Assert.False(File.Exists(InputFile))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub GnupgThatCannotStartLeavesNoInputFile()
+        WithPath("", Sub()
+                         Using w = UI.Open()
+                             Assert.ThrowsAny(Of Exception)(Sub() Execute(w, "secret", w.ckbSign))
+                             Assert.False(File.Exists(InputFile))
+                         End Using
+                     End Sub)
+    End Sub
+
+    ''' <summary>Runs the action with PATH set to the given folders.</summary>
+    Private Shared Sub WithPath(folders As String, action As Action)
+        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", folders)
+        Try
+            action()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
     End Sub
 
     <Fact>
