@@ -299,7 +299,10 @@ Public Class MainWindow
         Dim StandardOutput As StreamReader = theProcess.StandardOutput
         Dim StandardError As StreamReader = theProcess.StandardError
 
-        Dim decryptionKey As String = StandardError.ReadToEnd() & StandardOutput.ReadToEnd()
+        ' Stdout is read at the same time, so a help text larger than the pipe buffer can't block
+        ' GnuPG while stderr is read to its end.
+        Dim helpText = StandardOutput.ReadToEndAsync()
+        Dim decryptionKey As String = StandardError.ReadToEnd() & helpText.Result
 
         tBoxGPGOut.Text = "GnuPG output:" & Environment.NewLine & decryptionKey
 

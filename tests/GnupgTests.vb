@@ -201,6 +201,18 @@ Public Class GnupgTests
             Assert.StartsWith("GnuPG output:", w.tBoxGPGOut.Text)
             Assert.Contains("--decrypt", w.tBoxGPGOut.Text)
         End Using
+
+        ' Again with a help text larger than the pipe's buffer, from a gpg2.exe that gives up after 10 s.
+        Dim folder = Commands.Run("mktemp", "-d").Trim()
+        File.WriteAllText(Path.Combine(folder, "gpg2.exe"), "#!/bin/sh" & vbLf & "exec timeout 10 sh -c 'yes -- --decrypt 2>/dev/null | head -c 100000'" & vbLf)
+        Commands.Run("chmod", "+x " & folder & "/gpg2.exe")
+        WithPath(folder & ":/usr/bin:/bin", Sub()
+                                                Using w = UI.Open()
+                                                    UI.Click(w.buttonTest)
+                                                    Assert.Equal("GnuPG output:".Length + 1 + 100000, w.tBoxGPGOut.Text.Length)
+                                                End Using
+                                            End Sub)
+        Directory.Delete(folder, True)
     End Sub
 
 End Class
