@@ -302,9 +302,9 @@ Public Class MainWindow
         ' Stdout is read at the same time, so a help text larger than the pipe buffer can't block
         ' GnuPG while stderr is read to its end.
         Dim helpText = StandardOutput.ReadToEndAsync()
-        Dim decryptionKey As String = StandardError.ReadToEnd() & helpText.Result
+        Dim gpgResponse As String = StandardError.ReadToEnd() & helpText.Result
 
-        tBoxGPGOut.Text = "GnuPG output:" & Environment.NewLine & decryptionKey
+        tBoxGPGOut.Text = "GnuPG output:" & Environment.NewLine & gpgResponse
 
         StandardOutput.Close()
         theProcess.Close()
@@ -363,11 +363,11 @@ Public Class MainWindow
         Dim StandardOutput As StreamReader = theProcess.StandardOutput
         Dim StandardError As StreamReader = theProcess.StandardError
 
-        Dim decryptionKey As String = StandardError.ReadToEnd() & StandardOutput.ReadToEnd()
+        Dim gpgResponse As String = StandardError.ReadToEnd() & StandardOutput.ReadToEnd()
 
         ' The success check below reads this pane, so it has to be filled first. A count of 0
         ' processed keys does not match [1-9].
-        tBoxGPGOut.Text = "GnuPG output:" & Environment.NewLine & decryptionKey
+        tBoxGPGOut.Text = "GnuPG output:" & Environment.NewLine & gpgResponse
 
         StandardOutput.Close()
         theProcess.Close()
